@@ -133,13 +133,13 @@ Public Class frmGenerateUsernames
                 If (user.FirstName.Length >= maxLength) Then
                     firstNameAllowdChars = user.FirstName.Substring(0, maxLength)
                 Else
-                    firstNameAllowdChars = user.FirstName & user.FirstName
+                    firstNameAllowdChars = user.FirstName
                 End If
 
                 If (user.LastName.Length >= maxLength) Then
                     lastNameAllowedChars = user.LastName.Substring(0, maxLength)
                 Else
-                    lastNameAllowedChars = user.LastName & user.LastName
+                    lastNameAllowedChars = user.LastName
                 End If
 
                 If cmbFirstLastCombination.SelectedIndex = 0 Then
