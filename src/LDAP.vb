@@ -11,3 +11,11 @@ Public Enum returnType
     distinguishedName
     ObjectGUID
 End Enum
+''' <summary>
+''' userAccountControl bits that CreateUserAccount and SetUserAccountSettings set.
+''' </summary>
+<Flags()> _
+Public Enum AdsUserFlags
+    NormalAccount = &H200
+    PasswordDoesNotExpire = &H10000
+End Enum
