@@ -39,6 +39,11 @@ Public Class dlgShowAD
 
     Public ReadOnly Property SelectedAD() As ADLookup
         Get
+            ' Once OK has kept the selection, that is the answer: closing may clear the tree's
+            ' selected node.
+            If _selectedAD IsNot Nothing Then
+                Return _selectedAD
+            End If
             ' A missing selection or a top-level node (no parent) yields an entry with empty path
             ' and type, carrying the localized notice as its name.
             If (tvAD.SelectedNode Is Nothing OrElse tvAD.SelectedNode.Parent Is Nothing) Then
@@ -54,6 +59,7 @@ Public Class dlgShowAD
         End Get
     End Property
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        _selectedAD = Me.SelectedAD
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
