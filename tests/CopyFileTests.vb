@@ -5,13 +5,12 @@ Imports ADUserImport
 ''' The copy file to home folders screen on folders made for the purpose.
 ''' </summary>
 Public Class CopyFileTests
-    Implements IDisposable
+    Inherits ScreenTests
 
     Private ReadOnly _screen As frmCopyFile = ADUserImport.My.MyProject.Forms.frmCopyFile
     Private ReadOnly _folders As String()
 
     Public Sub New()
-        TestDirectory.UseCopyOfSeed()
         Dim baseFolder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         _folders = {"ann", "bob", "carl"}.Select(Function(n) Directory.CreateDirectory(Path.Combine(baseFolder, n)).FullName).ToArray()
         Dim fileToCopy As String = Path.Combine(baseFolder, "welcome.txt")
@@ -21,12 +20,6 @@ Public Class CopyFileTests
         ' What the base folder button does once its dialog has given the folder.
         _screen.txtBaseFolder.Text = baseFolder
         _screen.chkFolderList.Items.AddRange(Directory.GetDirectories(baseFolder))
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            frm.Dispose()
-        Next
     End Sub
 
     <Fact>

@@ -5,21 +5,10 @@ Imports ADUserImport
 ''' Step 3 of the wizard, the print screen and the report.
 ''' </summary>
 Public Class CreateAccountTests
-    Implements IDisposable
+    Inherits ScreenTests
 
     Private Const SalesDn As String = "OU=Sales,OU=Staff,DC=example,DC=local"
     Private Const SalesTeamDn As String = "CN=Sales Team,OU=Groups,DC=example,DC=local"
-    Private ReadOnly _forms As ADUserImport.My.MyProject.MyForms = ADUserImport.My.MyProject.Forms
-
-    Public Sub New()
-        TestDirectory.UseCopyOfSeed()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            frm.Dispose()
-        Next
-    End Sub
 
     Private Shared Function Accounts() As List(Of ADUser)
         Return New List(Of ADUser) From {

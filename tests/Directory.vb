@@ -21,3 +21,22 @@ Public Module TestDirectory
         Return copy
     End Function
 End Module
+
+''' <summary>
+''' Tests of the screens: each starts on a copy of the seed and ends with every open form gone.
+''' </summary>
+Public MustInherit Class ScreenTests
+    Implements IDisposable
+
+    Friend ReadOnly _forms As ADUserImport.My.MyProject.MyForms = ADUserImport.My.MyProject.Forms
+
+    Protected Sub New()
+        TestDirectory.UseCopyOfSeed()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            frm.Dispose()
+        Next
+    End Sub
+End Class

@@ -6,14 +6,13 @@ Imports ADUserImport
 ''' The update user passwords screen on the users of the seed's Sales unit.
 ''' </summary>
 Public Class UpdatePasswordTests
-    Implements IDisposable
+    Inherits ScreenTests
 
     Private Const SalesDn As String = "OU=Sales,OU=Staff,DC=example,DC=local"
     Private ReadOnly _mgr As New ADManager()
     Private ReadOnly _screen As frmUpdatePassword = ADUserImport.My.MyProject.Forms.frmUpdatePassword
 
     Public Sub New()
-        TestDirectory.UseCopyOfSeed()
         ' What the unit browser button does once the dialog has handed back the unit.
         _screen.Show()
         GetType(frmUpdatePassword).GetField("_adSpaceSelected", BindingFlags.NonPublic Or BindingFlags.Instance) _
@@ -21,12 +20,6 @@ Public Class UpdatePasswordTests
         _screen.SetUserNames(_mgr.FindMembersInOU(SalesDn, "user"))
         _screen.lstGeneratedUsernames.SetSelected(0, True)
         _screen.lstGeneratedUsernames.SetSelected(1, True)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            frm.Dispose()
-        Next
     End Sub
 
     Private Function Updated() As List(Of ADUser)

@@ -7,20 +7,12 @@ Imports ADUserImport
 ''' them.
 ''' </summary>
 Public Class WizardTests
-    Implements IDisposable
+    Inherits ScreenTests
 
-    Private ReadOnly _forms As ADUserImport.My.MyProject.MyForms = ADUserImport.My.MyProject.Forms
 
     Public Sub New()
-        TestDirectory.UseCopyOfSeed()
         ' The default password list is named relative to the program's folder.
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            frm.Dispose()
-        Next
     End Sub
 
     Private Shared Function WriteFile(ByVal ParamArray lines As String()) As String
