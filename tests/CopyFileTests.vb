@@ -7,7 +7,7 @@ Imports ADUserImport
 Public Class CopyFileTests
     Inherits ScreenTests
 
-    Private ReadOnly _screen As frmCopyFile = ADUserImport.My.MyProject.Forms.frmCopyFile
+    Private ReadOnly _screen As frmCopyFile = _forms.frmCopyFile
     Private ReadOnly _folders As String()
 
     Public Sub New()
@@ -53,7 +53,7 @@ Public Class CopyFileTests
 
     <Fact>
     Public Sub CloseLeavesTheMainMenuOpen()
-        Dim menu As frmMainMenu = ADUserImport.My.MyProject.Forms.frmMainMenu
+        Dim menu As frmMainMenu = _forms.frmMainMenu
         menu.Show()
         _screen.btnClose.PerformClick()
         Assert.False(_screen.Visible)

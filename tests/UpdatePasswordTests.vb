@@ -10,7 +10,7 @@ Public Class UpdatePasswordTests
 
     Private Const SalesDn As String = "OU=Sales,OU=Staff,DC=example,DC=local"
     Private ReadOnly _mgr As New ADManager()
-    Private ReadOnly _screen As frmUpdatePassword = ADUserImport.My.MyProject.Forms.frmUpdatePassword
+    Private ReadOnly _screen As frmUpdatePassword = _forms.frmUpdatePassword
 
     Public Sub New()
         ' What the unit browser button does once the dialog has handed back the unit.
