@@ -90,10 +90,12 @@ Public Class ADManager
             Try
                 Dim res As DirectoryEntry
                 res = New DirectoryEntry(connPrefix & adDom, userName, password)
-                res.AuthenticationType = AuthenticationTypes.Secure
-                ' DirectoryEntry binds lazily; reading NativeObject forces the bind, so bad
-                ' credentials or an unreachable domain throw here.
-                Dim nativeObject = res.NativeObject
+                Using res
+                    res.AuthenticationType = AuthenticationTypes.Secure
+                    ' DirectoryEntry binds lazily; reading NativeObject forces the bind, so bad
+                    ' credentials or an unreachable domain throw here.
+                    Dim nativeObject = res.NativeObject
+                End Using
                 bOk = True
             Catch ex As Exception
                 bOk = False
@@ -120,10 +122,12 @@ Public Class ADManager
             Try
                 Dim res As DirectoryEntry
                 res = New DirectoryEntry(connPrefix & adDom, userName, password)
-                res.AuthenticationType = AuthenticationTypes.Secure
-                ' Same bind test as IsUserAuthenticated, but it ignores bNoAD and records the
-                ' failure text in sCurError.
-                Dim nativeObject = res.NativeObject
+                Using res
+                    res.AuthenticationType = AuthenticationTypes.Secure
+                    ' Same bind test as IsUserAuthenticated, but it ignores bNoAD and records the
+                    ' failure text in sCurError.
+                    Dim nativeObject = res.NativeObject
+                End Using
                 bOk = True
             Catch ex As Exception
                 bOk = False
@@ -212,6 +216,8 @@ Public Class ADManager
                             If ouFilter = "*" Or (child.SchemaClassName = "organizationalUnit" AndAlso InStr(ouFilter, child.Name.Remove(0, 3))) Then
                                 addOU = True
                             End If
+                            ' Each filter applies to its own class; other classes pass.
+                            If (child.SchemaClassName = "group" AndAlso Not addGroup) OrElse (child.SchemaClassName = "organizationalUnit" AndAlso Not addOU) Then Continue For
                             ' InStr above is a substring test, so schemaFilter can list several
                             ' class names in one string.
                             Dim lkp As New ADLookup()
@@ -312,7 +318,8 @@ Public Class ADManager
             'result parse: exception thrown is resolver is not found in the Ldap searching domain
             If result Is Nothing Then
                 ' Not found throws rather than returning an empty string; UpdateUserAccount
-                ' catches only DirectoryServicesCOMException, so this reaches its caller.
+                ' turns it into its not-found message.
+                search.Dispose()
                 Throw New NullReferenceException("unable to locate the distinguishedName for the object " & _
                                                      objectName & " in the " & LdapDomain & " domain")
             End If
@@ -328,6 +335,7 @@ Public Class ADManager
             If returnValue.Equals(returnType.ObjectGUID) Then
                 resolvedPath = "LDAP://" + resultEntry.Guid.ToString()
             End If
+            resultEntry.Dispose()
             search.Dispose()
         End Using
         '
@@ -438,6 +446,8 @@ Public Class ADManager
         For Each strPropName As String In dirEntry.Properties.PropertyNames
             props.Add(strPropName)
         Next
+        dirEntry.Close()
+        dirEntry.Dispose()
         '
         Return props
     End Function
@@ -509,7 +519,13 @@ Public Class ADManager
                     objectGUID = userEntry.Guid.ToString()
 
                     'password change works only if the object is a not created record
-                    userEntry.Invoke("SetPassword", New String() {New String(adUsr.PassWord)})
+                    Try
+                        userEntry.Invoke("SetPassword", New String() {New String(adUsr.PassWord)})
+                    Catch intEx As Reflection.TargetInvocationException
+                        ' A refused password removes the account again, which is still disabled.
+                        defDirectoryEntry.Children.Remove(userEntry)
+                        Return String.Format("<!> {0}", intEx.InnerException.Message)
+                    End Try
                     ' PwdLastSet of 0 forces a password change at next logon.
                     If changePassAtFirstLogon Then
                         'user must change password at the first login
@@ -639,6 +655,8 @@ Public Class ADManager
             Else
                 objectGUID = String.Format("<!> {0}", ex.Message)
             End If
+        Catch ex As NullReferenceException
+            objectGUID = String.Format("<!> User {0} not found", adUsr.FullName)
         End Try
         '
         'returns
@@ -658,7 +676,7 @@ Public Class ADManager
             Using entry
                 ' Try to open the members attribute of the group, and add the new user.
                 Dim droppedDn As String = userDn.Replace(connPrefix, "")
-                droppedDn = droppedDn.Replace(adDom, "")
+                droppedDn = droppedDn.Replace(adDom & "/", "")
                 ' Adding a DN already in member makes CommitChanges throw, and that error reaches
                 ' the caller.
                 entry.Properties("member").Add(droppedDn)

@@ -39,6 +39,8 @@ Public Class BuildADTree
         ' Clearing the branches first keeps repeated queries from adding duplicate nodes.
         _groupNode.Nodes.Clear()
         _ouNode.Nodes.Clear()
+        _groupNode.Text = "Groups"
+        _ouNode.Text = "Ou"
         _objectView.Update()
         _objectView.ExpandAll()
         QueryObjectsByNETClasses()
@@ -280,7 +282,9 @@ Public Class BuildADTree
             Using results As SearchResultCollection = searcher.FindAll()
                 Try
                     For Each sr As SearchResult In results
-                        AddObjectToTree(sr.GetDirectoryEntry())
+                        Using de As DirectoryEntry = sr.GetDirectoryEntry()
+                            AddObjectToTree(de)
+                        End Using
                     Next
                 Catch ex As Exception
                     Throw ex

@@ -49,6 +49,14 @@ Public Class DirectoryTests
     End Sub
 
     <Fact>
+    Public Sub ListsOnlyTheUnitsAndGroupsThatTheFiltersName()
+        Dim units = _mgr.EnumerateOU("DC=example,DC=local", "organizationalUnit", "*", "Staff")
+        Assert.Equal({"Staff"}, units.Select(Function(o) o.Name).ToArray())
+        Dim groups = _mgr.EnumerateOU("OU=Groups,DC=example,DC=local", "group", "Helpdesk", "*")
+        Assert.Equal({"Helpdesk"}, groups.Select(Function(o) o.Name).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub FindsTheUsersOfAUnitAndTheirNames()
         Dim users As List(Of ADUser) = _mgr.FindMembersInOU(SalesDn, "user")
         Assert.Equal({"bjones", "cbrown"}, users.Select(Function(u) u.UserName).ToArray())
@@ -77,6 +85,18 @@ Public Class DirectoryTests
 
         Dim again As String = _mgr.CreateUserAccount(SalesDn, user, "", 0, 0, Date.MaxValue, False, "", "", "")
         Assert.StartsWith("<!>", again)
+
+        ' A unit path that names the domain as its server, as a domain controller gives it.
+        Dim mary As New ADUser("Mary", "Jones", "", "mjones", "Secret123")
+        Assert.DoesNotContain("<!>", _mgr.CreateUserAccount("example.local/" & SalesDn, mary, SalesTeamDn, 0, 0, Date.MaxValue, False, "", "", ""))
+        Assert.Contains(SalesTeamDn, _mgr.Groups("LDAP://CN=Mary Jones," & SalesDn, False).Cast(Of String)())
+    End Sub
+
+    <Fact>
+    Public Sub APasswordTheDomainRefusesLeavesNoAccount()
+        Dim user As New ADUser("Dan", "Short", "", "dshort", "abc")
+        Assert.StartsWith("<!> The password does not meet", _mgr.CreateUserAccount(SalesDn, user, "", 0, 0, Date.MaxValue, False, "", "", ""))
+        Assert.DoesNotContain("dshort", _mgr.FindMembersInOU(SalesDn, "user").Select(Function(u) u.UserName))
     End Sub
 
     <Fact>
@@ -87,6 +107,8 @@ Public Class DirectoryTests
 
         bob.PassWord = "abc"
         Assert.StartsWith("<!> The password does not meet", _mgr.UpdateUserAccount(SalesDn, bob, "", False))
+        Dim nobody As New ADUser("No", "Body", "", "nobody", "NewSecret9")
+        Assert.Equal("<!> User No Body not found", _mgr.UpdateUserAccount(SalesDn, nobody, "", False))
     End Sub
 
     <Fact>

@@ -57,14 +57,21 @@ Namespace System.DirectoryServices
             Return o
         End Function
 
-        ''' <summary>An entry that the first CommitChanges creates.</summary>
-        Friend Shared Function NewChild(dn As String, schemaClassName As String) As DirectoryEntry
-            Return New DirectoryEntry("LDAP://" & dn) With {._dn = dn, ._class = schemaClassName, ._isNew = True}
+        ''' <summary>An entry that the first CommitChanges creates, on the server of its parent.</summary>
+        Friend Shared Function NewChild(server As String, dn As String, schemaClassName As String) As DirectoryEntry
+            Return New DirectoryEntry("LDAP://" & server & dn) With {._dn = dn, ._class = schemaClassName, ._isNew = True}
         End Function
+
+        ''' <summary>The server part of the path, with its slash: "example.local/", or "".</summary>
+        Friend ReadOnly Property Server As String
+            Get
+                Return ServerOf(_path)
+            End Get
+        End Property
 
         Public ReadOnly Property Path As String
             Get
-                Return "LDAP://" & Dn
+                Return "LDAP://" & Server & Dn
             End Get
         End Property
 
@@ -210,8 +217,18 @@ Namespace System.DirectoryServices
         End Sub
 
         Public Function Add(name As String, schemaClassName As String) As DirectoryEntry
-            Return DirectoryEntry.NewChild(name & "," & _parent.Dn, schemaClassName)
+            Return DirectoryEntry.NewChild(_parent.Server, name & "," & _parent.Dn, schemaClassName)
         End Function
+
+        ''' <summary>Deletes a child that has no children of its own.</summary>
+        Public Sub Remove(entry As DirectoryEntry)
+            Dim o = entry.Obj()
+            If Objects().Any(Function(x) Eq(ParentDn(x.Dn), o.Dn)) Then
+                Throw Fail("The directory service can perform the requested operation only on a leaf object.", &H8007208C)
+            End If
+            Objects().Remove(o)
+            Save()
+        End Sub
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Dim dn = _parent.Obj().Dn

@@ -122,14 +122,25 @@ Namespace System.DirectoryServices
         End Function
 
         ''' <summary>The DN that an ADsPath names: "LDAP://" followed by a DN, by a domain's DNS name,
-        ''' or by nothing (the first domain); the prefix may be left out.</summary>
+        ''' or by nothing (the first domain), after a server and a slash where there is one; the
+        ''' prefix may be left out.</summary>
         Friend Function ResolvePath(adsPath As String) As String
             Dim p = If(adsPath, "").Trim()
             If p.StartsWith("LDAP://", StringComparison.OrdinalIgnoreCase) Then p = p.Substring(7)
+            p = p.Substring(ServerOf(p).Length)
             If p.Contains("=") Then Return p
             Dim d = Domains().FirstOrDefault(Function(o) p = "" OrElse Eq(DnsName(o.Dn), p))
             If d Is Nothing Then Throw Fail("The server is not operational.", &H8007203A)
             Return d.Dn
+        End Function
+
+        ''' <summary>The server part of an ADsPath with its slash, as "example.local/" in
+        ''' "LDAP://example.local/OU=Sales,DC=example,DC=local", or "".</summary>
+        Friend Function ServerOf(adsPath As String) As String
+            Dim p = If(adsPath, "")
+            Dim start = If(p.StartsWith("LDAP://", StringComparison.OrdinalIgnoreCase), 7, 0), slash = p.IndexOf("/"c, start)
+            If slash < 0 OrElse p.Substring(start, slash - start).Contains("=") Then Return ""
+            Return p.Substring(start, slash + 1 - start)
         End Function
 
         ''' <summary>Index of the comma that ends the RDN (a comma escaped with \ does not), or -1.</summary>
