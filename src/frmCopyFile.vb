@@ -38,12 +38,12 @@ Public Class frmCopyFile
     Private Sub bntCopyToSelectedFolders_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bntCopyToSelectedFolders.Click
         If chkFolderList.CheckedItems.Count > 0 Then
             progFilesCopied.Maximum = 1
+            progFilesCopied.Value = 0
             ' One increment per checked folder fills the bar exactly.
             progFilesCopied.Maximum = chkFolderList.CheckedItems.Count
             For Each chkFolder As String In chkFolderList.CheckedItems
-                ' File.Copy does not overwrite, so an existing file of the same name throws and
-                ' stops the remaining copies.
-                File.Copy(txtFileToCopy.Text, Path.Combine(chkFolder, Path.GetFileName(txtFileToCopy.Text)))
+                ' A file of the same name already in the folder is replaced.
+                File.Copy(txtFileToCopy.Text, Path.Combine(chkFolder, Path.GetFileName(txtFileToCopy.Text)), True)
                 progFilesCopied.Increment(1)
             Next
         End If

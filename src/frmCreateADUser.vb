@@ -40,11 +40,12 @@ Public Class frmCreateADUser
     ''' cancelled.
     ''' </summary>
     Private Function ShowAD(ByVal schemaClassFilter As String) As ADLookup
-        Dim oDlg As New dlgShowAD
-        oDlg.SchemaClassFilter = schemaClassFilter
-        If (oDlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
-            Return oDlg.SelectedAD
-        End If
+        Using oDlg As New dlgShowAD
+            oDlg.SchemaClassFilter = schemaClassFilter
+            If (oDlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
+                Return oDlg.SelectedAD
+            End If
+        End Using
         Return Nothing
     End Function
 

@@ -53,6 +53,7 @@ Public Class frmGenerateUsernames
                     Me.BindUsernameList()
                 End If
             End If
+            dlgEdit.Dispose()
         End If
     End Sub
 
@@ -77,6 +78,9 @@ Public Class frmGenerateUsernames
         ElseIf (cmbFirstLastCombination.SelectedIndex >= 2 AndAlso numMaxLength.Value <= (txtUsernamePrefix.Text.Length + 1)) Then
             lblValidateMsg.Text = locRM.GetString("PrefixAndTheFirstLongerThanUsername")
             validate = False
+        ElseIf (cmbFirstLastCombination.SelectedIndex < 0) Then
+            lblValidateMsg.Text = locRM.GetString("NoNamePatternSelected")
+            validate = False
 
         End If
         lblValidateMsg.Visible = Not validate
@@ -96,8 +100,7 @@ Public Class frmGenerateUsernames
         ' characters for the last name.
         maxLength = maxLength - txtUsernamePrefix.Text.Length
 
-        ' With no pattern selected, SelectedIndex is -1 and falls into this branch. No format
-        ' below matches -1, so each name stays empty.
+        ' ValidateUserNameProp has refused a missing pattern, so SelectedIndex is 0 to 3 here.
         If cmbFirstLastCombination.SelectedIndex <= 1 Then
             maxLength = maxLength - 2
         ElseIf (cmbFirstLastCombination.SelectedIndex >= 2) Then

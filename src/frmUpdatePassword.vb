@@ -70,7 +70,7 @@ Public Class frmUpdatePassword
                 BindUsernameList()
             End If
         End If
-        
+        oDlg.Dispose()
 
     End Sub
 
@@ -140,7 +140,8 @@ Public Class frmUpdatePassword
 
                         ' Unchecking rbtnChangeAtFirstLogon means rbtnPassNeverExpires is chosen,
                         ' since both share one group.
-                        sStatus = oADM.UpdateUserAccount(_adSpaceSelected.Path, oCurrUser, "", rbtnChangeAtFirstLogon.Checked)
+                        ' Users handed in without a chosen unit are looked up in the whole domain.
+                        sStatus = oADM.UpdateUserAccount(If(_adSpaceSelected Is Nothing, oADM.ADDomain, _adSpaceSelected.Path), oCurrUser, "", rbtnChangeAtFirstLogon.Checked)
 
                         oCurrUser.Status = sStatus
                         lstUser.Add(oCurrUser)
@@ -240,9 +241,8 @@ Public Class frmUpdatePassword
         Dim lstPassWords As New List(Of String)
         Dim lines As String() = System.IO.File.ReadAllLines(fileName)
         For Each currName As String In lines
-            ' Empty lines are skipped. The length is checked before trimming, so a line of only
-            ' spaces is added as an empty password.
-            If (currName.Length > 0) Then
+            ' Empty and blank lines are skipped.
+            If (currName.Trim.Length > 0) Then
                 lstPassWords.Add(currName.Trim)
             End If
         Next
@@ -252,7 +252,7 @@ Public Class frmUpdatePassword
     Private Function ReadPassWord(ByVal passCnt As Integer) As Boolean
         Dim bReturn As Boolean = True
         If rbtnImportFile.Checked Then
-            If (txtPasswordFile.Text <> "") Then
+            If (System.IO.File.Exists(txtPasswordFile.Text)) Then
                 _passwordList = ImportPassword(txtPasswordFile.Text)
             Else
                 MsgBox(locRM.GetString("NoPasswordImportFileSelected"))
@@ -261,8 +261,8 @@ Public Class frmUpdatePassword
 
         ElseIf rbtnDefaultList.Checked Then
             ' This label holds the "defaultPassFile" app setting, and it is empty when that
-            ' setting is missing.
-            If (lblDefaultPasswordFile.Text <> "") Then
+            ' setting is missing; a missing setting or file gives the message.
+            If (System.IO.File.Exists(lblDefaultPasswordFile.Text)) Then
                 _passwordList = ImportPassword(lblDefaultPasswordFile.Text)
             Else
                 MsgBox(locRM.GetString("NoDefaultPasswordFileFound"))
@@ -285,6 +285,10 @@ Public Class frmUpdatePassword
 
         Else
             MsgBox(locRM.GetString("NoPasswordInputSelected"))
+            bReturn = False
+        End If
+        If bReturn AndAlso _passwordList.Count = 0 Then
+            MsgBox(locRM.GetString("NoPasswordInFile"))
             bReturn = False
         End If
         Return bReturn

@@ -16,21 +16,25 @@ Public Class frmUserImportWizard
     End Sub
 
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
-        If txtUserFile.Text = "" Then
+        If Not IO.File.Exists(txtUserFile.Text) Then
             MsgBox(locRM.GetString("NoUserImportFileSelected"))
             Exit Sub
         End If
+        ' The file is read as it is now, whether it was picked or typed.
+        _importedUser = ImportUser(txtUserFile.Text)
         If ReadPassWord() Then
             Dim i As Integer = 0
-            ' Passwords are matched to users by position, so a password file needs at least as
-            ' many non-empty lines as there are users.
+            ' Passwords are matched to users by position; a list shorter than the users gives the
+            ' rest the first password, as the update screen does.
             For Each us As ADUser In _importedUser
                 ' The shared password is read straight from the text box, because the list built
                 ' for it holds only one entry.
                 If rbtnSameForAll.Checked Then
                     us.PassWord = txtSameForAll.Text
-                Else
+                ElseIf _passwordList.Count > i Then
                     us.PassWord = _passwordList(i)
+                Else
+                    us.PassWord = _passwordList(0)
                 End If
                 i += 1
             Next
@@ -47,14 +51,14 @@ Public Class frmUserImportWizard
         ' The chosen file is read again here, so the list reflects the file as it is when Next is
         ' clicked.
         If rbtnImportFile.Checked Then
-            If txtPasswordFile.Text <> "" Then
+            If IO.File.Exists(txtPasswordFile.Text) Then
                 _passwordList = ImportPassword(txtPasswordFile.Text)
             Else
                 MsgBox(locRM.GetString("NoPasswordImportFileSelected"))
                 ReadPassWord = False
             End If
         ElseIf rbtnDefaultList.Checked Then
-            If lblDefaultPasswordFile.Text <> "" Then
+            If IO.File.Exists(lblDefaultPasswordFile.Text) Then
                 _passwordList = ImportPassword(lblDefaultPasswordFile.Text)
             Else
                 MsgBox(locRM.GetString("NoDefaultPasswordFileFound"))
@@ -79,6 +83,10 @@ Public Class frmUserImportWizard
             MsgBox(locRM.GetString("NoPasswordInputSelected"))
             ReadPassWord = False
         End If
+        If ReadPassWord AndAlso _passwordList.Count = 0 AndAlso Not rbtnGenerateStrong.Checked Then
+            MsgBox(locRM.GetString("NoPasswordInFile"))
+            ReadPassWord = False
+        End If
     End Function
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -87,7 +95,7 @@ Public Class frmUserImportWizard
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             txtUserFile.Text = OpenFileDialog1.FileName
             If txtUserFile.Text <> "" Then
-                ' The user list is only filled when a file is picked through this dialog.
+                ' Next reads the file again, so a path typed into the box works as well.
                 _importedUser = ImportUser(txtUserFile.Text)
             End If
         End If
@@ -128,10 +136,12 @@ Public Class frmUserImportWizard
                     ' The description may start with a tab after the space, so leading tabs are
                     ' removed.
                     adUser.Description = strArr(3).TrimStart(ControlChars.Tab)
-                ElseIf strArr.Length > 2 Then
+                Else
                     adUser.FirstName = strArr(0)
                     adUser.LastName = strArr(1)
-                    adUser.Description = strArr(2).TrimStart(ControlChars.Tab)
+                    If strArr.Length > 2 Then
+                        adUser.Description = strArr(2).TrimStart(ControlChars.Tab)
+                    End If
                 End If
                 ImportUser.Add(adUser)
             End If
@@ -148,8 +158,9 @@ Public Class frmUserImportWizard
         ImportPassword = New List(Of String)
 
         For Each line In IO.File.ReadAllLines(fileName)
-            ' Empty lines are skipped so they do not shift which password goes to which user.
-            If line.Length > 0 Then
+            ' Empty and blank lines are skipped so they do not shift which password goes to which
+            ' user.
+            If line.Trim.Length > 0 Then
                 ImportPassword.Add(line.Trim)
             End If
         Next

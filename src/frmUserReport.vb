@@ -29,10 +29,10 @@ Public Class frmUserReport
         Dim rdlcFileNameSingle As String = String.Format("UserListSingle.{0}.rdlc", ci.Name)
 
         ' Set a default report if a specific resource is not found.
-        If Not File.Exists(rdlcFileName) Then
+        If Not File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, rdlcFileName)) Then
             rdlcFileName = "Userlist.rdlc"
         End If
-        If Not File.Exists(rdlcFileNameSingle) Then
+        If Not File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, rdlcFileNameSingle)) Then
             rdlcFileNameSingle = "UserListSingle.rdlc"
         End If
 

@@ -44,11 +44,11 @@ Public Class CopyFileTests
     End Sub
 
     <Fact>
-    Public Sub AFileAlreadyThereStopsTheCopies()
+    Public Sub AFileAlreadyThereIsReplacedAndTheOthersCopied()
         File.WriteAllText(Path.Combine(_folders(0), "welcome.txt"), "Old")
         _screen.btnSelectAll.PerformClick()
-        Assert.Throws(Of IOException)(Sub() _screen.bntCopyToSelectedFolders.PerformClick())
-        Assert.False(File.Exists(Path.Combine(_folders(1), "welcome.txt")))
+        _screen.bntCopyToSelectedFolders.PerformClick()
+        Assert.All(_folders, Sub(f) Assert.Equal("Welcome", File.ReadAllText(Path.Combine(f, "welcome.txt"))))
     End Sub
 
     <Fact>

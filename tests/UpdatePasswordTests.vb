@@ -44,6 +44,16 @@ Public Class UpdatePasswordTests
     End Sub
 
     <Fact>
+    Public Sub UsersHandedInWithoutAUnitAreFoundInTheDomain()
+        GetType(frmUpdatePassword).GetField("_adSpaceSelected", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(_screen, Nothing)
+        _screen.rbtnSameForAll.Checked = True
+        _screen.txtSameForAll.Text = "Shared7pass"
+        _screen.btnUpdateUsers.PerformClick()
+
+        Assert.Equal({"", ""}, Updated().Select(Function(u) u.Status).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub MarksAPasswordTheDomainRefuses()
         _screen.rbtnSameForAll.Checked = True
         _screen.txtSameForAll.Text = "abc"

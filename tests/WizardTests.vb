@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports ADUserImport
 
 ''' <summary>
@@ -21,16 +20,6 @@ Public Class WizardTests
         Return fileName
     End Function
 
-    ''' <summary>
-    ''' What the users file button does once its dialog has given the file.
-    ''' </summary>
-    Private Shared Sub PickUsersFile(ByVal wizard As frmUserImportWizard, ByVal fileName As String)
-        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-        wizard.txtUserFile.Text = fileName
-        Dim users As Object = GetType(frmUserImportWizard).GetMethod("ImportUser", flags).Invoke(wizard, {fileName})
-        GetType(frmUserImportWizard).GetField("_importedUser", flags).SetValue(wizard, users)
-    End Sub
-
     <Theory>
     <InlineData("import")>
     <InlineData("default")>
@@ -39,7 +28,8 @@ Public Class WizardTests
     Public Sub Step1HandsTheUsersWithTheirPasswordsToStep2(ByVal source As String)
         Dim wizard As frmUserImportWizard = _forms.frmUserImportWizard
         wizard.Show()
-        PickUsersFile(wizard, WriteFile("John Smith Sales", "Mary Ann Jones Accounting", "Single"))
+        ' The path typed into the box, as the browse button also leaves it there.
+        wizard.txtUserFile.Text = WriteFile("John Smith Sales", "Mary Ann Jones Accounting", "Peter Miller", "Single")
         Select Case source
             Case "import"
                 wizard.rbtnImportFile.Checked = True
@@ -56,16 +46,17 @@ Public Class WizardTests
 
         Assert.False(wizard.Visible)
         Dim users As List(Of ADUser) = _forms.frmGenerateUsernames.lstImportedUserNames.Items.Cast(Of ADUser)().ToList()
-        Assert.Equal({"John Smith", "Mary Ann Jones"}, users.Select(Function(u) u.FullName).ToArray())
+        Assert.Equal({"John Smith", "Mary Ann Jones", "Peter Miller"}, users.Select(Function(u) u.FullName).ToArray())
         Assert.Equal("Accounting", users(1).Description)
         Dim passwords As String() = users.Select(Function(u) u.PassWord).ToArray()
         Select Case source
             Case "import"
-                Assert.Equal({"First1pass", "Second2pass"}, passwords)
+                ' One password short: the last user gets the first.
+                Assert.Equal({"First1pass", "Second2pass", "First1pass"}, passwords)
             Case "default"
-                Assert.Equal(File.ReadAllLines("passwords.txt").Take(2).ToArray(), passwords)
+                Assert.Equal(File.ReadAllLines("passwords.txt").Take(3).ToArray(), passwords)
             Case "same"
-                Assert.Equal({"Shared7pass", "Shared7pass"}, passwords)
+                Assert.Equal({"Shared7pass", "Shared7pass", "Shared7pass"}, passwords)
             Case "generate"
                 For Each pwd As String In passwords
                     Assert.Matches("^(?=.*[A-Z])(?=.*[a-z])(?=.*[0-9])[A-Za-z0-9]{8}$", pwd)
@@ -96,17 +87,19 @@ Public Class WizardTests
         Assert.Equal(expected & " / pw1", step2.lstGeneratedUsernames.GetItemText(step2.lstGeneratedUsernames.Items(0)))
     End Sub
 
-    <Fact>
-    Public Sub Step2RefusesAPrefixTooLongForTheMaximum()
+    <Theory>
+    <InlineData("abcd", 0, "The prefix is longer than the maximum length for a username")>
+    <InlineData("", -1, "No name pattern selected")>
+    Public Sub Step2RefusesWhatGivesNoName(ByVal prefix As String, ByVal pattern As Integer, ByVal message As String)
         Dim step2 As frmGenerateUsernames = _forms.frmGenerateUsernames
         step2.SetImportedUsers(New List(Of ADUser) From {New ADUser("John", "Smith", "", Nothing, "pw1")})
         step2.Show()
         step2.numMaxLength.Value = 4
-        step2.txtUsernamePrefix.Text = "abcd"
-        step2.cmbFirstLastCombination.SelectedIndex = 0
+        step2.txtUsernamePrefix.Text = prefix
+        step2.cmbFirstLastCombination.SelectedIndex = pattern
         step2.btnGenerateUSernames.PerformClick()
 
-        Assert.Equal("The prefix is longer than the maximum length for a username", step2.lblValidateMsg.Text)
+        Assert.Equal(message, step2.lblValidateMsg.Text)
         Assert.Equal(0, step2.lstGeneratedUsernames.Items.Count)
     End Sub
 

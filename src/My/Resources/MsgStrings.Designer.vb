@@ -93,6 +93,24 @@ Namespace My.Resources
         End Property
         
         '''<summary>
+        '''  Looks up a localized string similar to No name pattern selected.
+        '''</summary>
+        Friend Shared ReadOnly Property NoNamePatternSelected() As String
+            Get
+                Return ResourceManager.GetString("NoNamePatternSelected", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized string similar to The password file holds no password.
+        '''</summary>
+        Friend Shared ReadOnly Property NoPasswordInFile() As String
+            Get
+                Return ResourceManager.GetString("NoPasswordInFile", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
         '''  Looks up a localized string similar to No password input selected.
         '''</summary>
         Friend Shared ReadOnly Property NoPasswordInputSelected() As String
