@@ -93,11 +93,8 @@ Public Class frmUserImportWizard
         OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
         OpenFileDialog1.FileName = String.Empty
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+            ' Next reads the file named in the box, picked here or typed.
             txtUserFile.Text = OpenFileDialog1.FileName
-            If txtUserFile.Text <> "" Then
-                ' Next reads the file again, so a path typed into the box works as well.
-                _importedUser = ImportUser(txtUserFile.Text)
-            End If
         End If
     End Sub
 

@@ -13,13 +13,18 @@ Public Class UpdatePasswordTests
     Private ReadOnly _screen As frmUpdatePassword = _forms.frmUpdatePassword
 
     Public Sub New()
-        ' What the unit browser button does once the dialog has handed back the unit.
         _screen.Show()
-        GetType(frmUpdatePassword).GetField("_adSpaceSelected", BindingFlags.NonPublic Or BindingFlags.Instance) _
-            .SetValue(_screen, New ADLookup(SalesDn, "Sales", "organizationalUnit"))
+        ChooseUnit(New ADLookup(SalesDn, "Sales", "organizationalUnit"))
         _screen.SetUserNames(_mgr.FindMembersInOU(SalesDn, "user"))
         _screen.lstGeneratedUsernames.SetSelected(0, True)
         _screen.lstGeneratedUsernames.SetSelected(1, True)
+    End Sub
+
+    ''' <summary>
+    ''' What the unit browser button does once the dialog has handed back the unit.
+    ''' </summary>
+    Private Sub ChooseUnit(ByVal unit As ADLookup)
+        GetType(frmUpdatePassword).GetField("_adSpaceSelected", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(_screen, unit)
     End Sub
 
     Private Function Updated() As List(Of ADUser)
@@ -45,7 +50,7 @@ Public Class UpdatePasswordTests
 
     <Fact>
     Public Sub UsersHandedInWithoutAUnitAreFoundInTheDomain()
-        GetType(frmUpdatePassword).GetField("_adSpaceSelected", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(_screen, Nothing)
+        ChooseUnit(Nothing)
         _screen.rbtnSameForAll.Checked = True
         _screen.txtSameForAll.Text = "Shared7pass"
         _screen.btnUpdateUsers.PerformClick()
