@@ -42,7 +42,7 @@ Partial Class frmGenerateUsernames
         Me.btnCancel = New System.Windows.Forms.Button()
         Me.lblValidateMsg = New System.Windows.Forms.Label()
         Me.TextBox1 = New System.Windows.Forms.TextBox()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btnHelp = New System.Windows.Forms.Button()
         CType(Me.numMaxLength, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -159,17 +159,17 @@ Partial Class frmGenerateUsernames
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.ReadOnly = True
         '
-        'Button1
+        'btnHelp
         '
-        resources.ApplyResources(Me.Button1, "Button1")
-        Me.Button1.Name = "Button1"
-        Me.Button1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.btnHelp, "btnHelp")
+        Me.btnHelp.Name = "btnHelp"
+        Me.btnHelp.UseVisualStyleBackColor = True
         '
         'frmGenerateUsernames
         '
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnHelp)
         Me.Controls.Add(Me.TextBox1)
         Me.Controls.Add(Me.lblValidateMsg)
         Me.Controls.Add(Me.btnCancel)
@@ -214,5 +214,5 @@ Partial Class frmGenerateUsernames
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents lblValidateMsg As System.Windows.Forms.Label
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnHelp As System.Windows.Forms.Button
 End Class

@@ -198,7 +198,7 @@ Public Class frmGenerateUsernames
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         ' Expects help.chm in the folder of the executable.
         System.Windows.Forms.Help.ShowHelp(Me, System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\help.chm")
     End Sub

@@ -68,7 +68,7 @@ Public Class frmMainMenu
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         ' The help file is looked up beside the executable, not in the working directory.
         System.Windows.Forms.Help.ShowHelp(Me, System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\help.chm")
 
@@ -88,7 +88,7 @@ Public Class frmMainMenu
     End Sub
 
 
-    Private Sub SToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SToolStripMenuItem.Click
+    Private Sub ShowHelpToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowHelpToolStripMenuItem.Click
         System.Windows.Forms.Help.ShowHelp(Me, System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\help.chm")
     End Sub
 

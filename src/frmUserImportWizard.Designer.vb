@@ -24,7 +24,7 @@ Partial Class frmUserImportWizard
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmUserImportWizard))
         Me.lblUserFile = New System.Windows.Forms.Label
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.btnUserFile = New System.Windows.Forms.Button
         Me.txtUserFile = New System.Windows.Forms.TextBox
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
         Me.grpPassWords = New System.Windows.Forms.GroupBox
@@ -39,7 +39,7 @@ Partial Class frmUserImportWizard
         Me.rbtnImportFile = New System.Windows.Forms.RadioButton
         Me.btnNext = New System.Windows.Forms.Button
         Me.btnCancel = New System.Windows.Forms.Button
-        Me.Button2 = New System.Windows.Forms.Button
+        Me.btnHelp = New System.Windows.Forms.Button
         Me.TextBox1 = New System.Windows.Forms.TextBox
         Me.grpPassWords.SuspendLayout()
         Me.SuspendLayout()
@@ -49,11 +49,11 @@ Partial Class frmUserImportWizard
         resources.ApplyResources(Me.lblUserFile, "lblUserFile")
         Me.lblUserFile.Name = "lblUserFile"
         '
-        'Button1
+        'btnUserFile
         '
-        resources.ApplyResources(Me.Button1, "Button1")
-        Me.Button1.Name = "Button1"
-        Me.Button1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.btnUserFile, "btnUserFile")
+        Me.btnUserFile.Name = "btnUserFile"
+        Me.btnUserFile.UseVisualStyleBackColor = True
         '
         'txtUserFile
         '
@@ -141,11 +141,11 @@ Partial Class frmUserImportWizard
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.UseVisualStyleBackColor = True
         '
-        'Button2
+        'btnHelp
         '
-        resources.ApplyResources(Me.Button2, "Button2")
-        Me.Button2.Name = "Button2"
-        Me.Button2.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.btnHelp, "btnHelp")
+        Me.btnHelp.Name = "btnHelp"
+        Me.btnHelp.UseVisualStyleBackColor = True
         '
         'TextBox1
         '
@@ -161,12 +161,12 @@ Partial Class frmUserImportWizard
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.TextBox1)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.btnHelp)
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnNext)
         Me.Controls.Add(Me.grpPassWords)
         Me.Controls.Add(Me.txtUserFile)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnUserFile)
         Me.Controls.Add(Me.lblUserFile)
         Me.Name = "frmUserImportWizard"
         Me.grpPassWords.ResumeLayout(False)
@@ -176,7 +176,7 @@ Partial Class frmUserImportWizard
 
     End Sub
     Friend WithEvents lblUserFile As System.Windows.Forms.Label
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnUserFile As System.Windows.Forms.Button
     Friend WithEvents txtUserFile As System.Windows.Forms.TextBox
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents grpPassWords As System.Windows.Forms.GroupBox
@@ -191,6 +191,6 @@ Partial Class frmUserImportWizard
     Friend WithEvents txtSameForAll As System.Windows.Forms.TextBox
     Friend WithEvents btnNext As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btnHelp As System.Windows.Forms.Button
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
 End Class

@@ -89,7 +89,7 @@ Public Class frmUserImportWizard
         End If
     End Function
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btnUserFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUserFile.Click
         OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
         OpenFileDialog1.FileName = String.Empty
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -182,7 +182,7 @@ Public Class frmUserImportWizard
         txtSameForAll.Enabled = rbtnSameForAll.Checked
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Help.ShowHelp(Me, IO.Path.GetDirectoryName(Application.ExecutablePath) & "\help.chm")
     End Sub
 End Class
