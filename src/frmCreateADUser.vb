@@ -96,7 +96,7 @@ Public Class frmCreateADUser
         frmMainMenu.Show()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Help.ShowHelp(Me, IO.Path.GetDirectoryName(Application.ExecutablePath) + "\help.chm")
     End Sub
 #End Region
@@ -163,12 +163,12 @@ Public Class frmCreateADUser
     Private Sub lstCreatedUserAccounts_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lstCreatedUserAccounts.MouseMove
         Dim index As Integer = lstCreatedUserAccounts.IndexFromPoint(e.X, e.Y)
         If index >= 0 AndAlso index < lstCreatedUserAccounts.Items.Count Then
-            Dim oAdm As ADUser = lstCreatedUserAccounts.Items(index)
+            Dim oUser As ADUser = lstCreatedUserAccounts.Items(index)
             ' A failed account shows its status, the others their full name.
-            If oAdm.Status.Contains("<!>") Then
-                Me.ToolTip1.SetToolTip(lstCreatedUserAccounts, oAdm.Status)
+            If oUser.Status.Contains("<!>") Then
+                Me.ToolTip1.SetToolTip(lstCreatedUserAccounts, oUser.Status)
             Else
-                Me.ToolTip1.SetToolTip(lstCreatedUserAccounts, oAdm.FullName)
+                Me.ToolTip1.SetToolTip(lstCreatedUserAccounts, oUser.FullName)
             End If
         End If
     End Sub
@@ -184,14 +184,14 @@ Public Class frmCreateADUser
 #Region "Draw Handler"
     Private Sub lstCreatedUserAccounts_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles lstCreatedUserAccounts.DrawItem
         If e.Index >= 0 AndAlso e.Index < lstCreatedUserAccounts.Items.Count Then
-            Dim oAdm As ADUser = lstCreatedUserAccounts.Items(e.Index)
+            Dim oUser As ADUser = lstCreatedUserAccounts.Items(e.Index)
             ' A status holding "<!>" marks an account that could not be created: drawn in red.
             Dim FontBrush As Brush = System.Drawing.Brushes.Black
-            If oAdm.Status.Contains("<!>") Then
+            If oUser.Status.Contains("<!>") Then
                 FontBrush = System.Drawing.Brushes.Red
             End If
             e.DrawBackground()
-            e.Graphics.DrawString(oAdm.UserNameAndPassword, e.Font, FontBrush, e.Bounds, StringFormat.GenericDefault)
+            e.Graphics.DrawString(oUser.UserNameAndPassword, e.Font, FontBrush, e.Bounds, StringFormat.GenericDefault)
         End If
     End Sub
 #End Region

@@ -24,10 +24,10 @@ Partial Class frmUpdatePassword
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmUpdatePassword))
-        Me.lblCreatedUsernames = New System.Windows.Forms.Label()
-        Me.lstCreatedUserAccounts = New System.Windows.Forms.ListBox()
-        Me.lstGeneratedUsernames = New System.Windows.Forms.ListBox()
-        Me.lblGeneratedUsers = New System.Windows.Forms.Label()
+        Me.lblUpdatedUsernames = New System.Windows.Forms.Label()
+        Me.lstUpdatedUserAccounts = New System.Windows.Forms.ListBox()
+        Me.lstUnitUsernames = New System.Windows.Forms.ListBox()
+        Me.lblUnitUsernames = New System.Windows.Forms.Label()
         Me.btnCancel = New System.Windows.Forms.Button()
         Me.btnNext = New System.Windows.Forms.Button()
         Me.FolderBrowserDialog1 = New System.Windows.Forms.FolderBrowserDialog()
@@ -51,34 +51,34 @@ Partial Class frmUpdatePassword
         Me.rbtnPassNeverExpires = New System.Windows.Forms.RadioButton()
         Me.rbtnChangeAtFirstLogon = New System.Windows.Forms.RadioButton()
         Me.btnUpdateUsers = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btnHelp = New System.Windows.Forms.Button()
         Me.grpPassWords.SuspendLayout()
         Me.grpPasswordProperties.SuspendLayout()
         Me.SuspendLayout()
         '
-        'lblCreatedUsernames
+        'lblUpdatedUsernames
         '
-        resources.ApplyResources(Me.lblCreatedUsernames, "lblCreatedUsernames")
-        Me.lblCreatedUsernames.Name = "lblCreatedUsernames"
+        resources.ApplyResources(Me.lblUpdatedUsernames, "lblUpdatedUsernames")
+        Me.lblUpdatedUsernames.Name = "lblUpdatedUsernames"
         '
-        'lstCreatedUserAccounts
+        'lstUpdatedUserAccounts
         '
-        resources.ApplyResources(Me.lstCreatedUserAccounts, "lstCreatedUserAccounts")
-        Me.lstCreatedUserAccounts.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
-        Me.lstCreatedUserAccounts.FormattingEnabled = True
-        Me.lstCreatedUserAccounts.Name = "lstCreatedUserAccounts"
+        resources.ApplyResources(Me.lstUpdatedUserAccounts, "lstUpdatedUserAccounts")
+        Me.lstUpdatedUserAccounts.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
+        Me.lstUpdatedUserAccounts.FormattingEnabled = True
+        Me.lstUpdatedUserAccounts.Name = "lstUpdatedUserAccounts"
         '
-        'lstGeneratedUsernames
+        'lstUnitUsernames
         '
-        resources.ApplyResources(Me.lstGeneratedUsernames, "lstGeneratedUsernames")
-        Me.lstGeneratedUsernames.FormattingEnabled = True
-        Me.lstGeneratedUsernames.Name = "lstGeneratedUsernames"
-        Me.lstGeneratedUsernames.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
+        resources.ApplyResources(Me.lstUnitUsernames, "lstUnitUsernames")
+        Me.lstUnitUsernames.FormattingEnabled = True
+        Me.lstUnitUsernames.Name = "lstUnitUsernames"
+        Me.lstUnitUsernames.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
         '
-        'lblGeneratedUsers
+        'lblUnitUsernames
         '
-        resources.ApplyResources(Me.lblGeneratedUsers, "lblGeneratedUsers")
-        Me.lblGeneratedUsers.Name = "lblGeneratedUsers"
+        resources.ApplyResources(Me.lblUnitUsernames, "lblUnitUsernames")
+        Me.lblUnitUsernames.Name = "lblUnitUsernames"
         '
         'btnCancel
         '
@@ -214,17 +214,17 @@ Partial Class frmUpdatePassword
         Me.btnUpdateUsers.Name = "btnUpdateUsers"
         Me.btnUpdateUsers.UseVisualStyleBackColor = True
         '
-        'Button1
+        'btnHelp
         '
-        resources.ApplyResources(Me.Button1, "Button1")
-        Me.Button1.Name = "Button1"
-        Me.Button1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.btnHelp, "btnHelp")
+        Me.btnHelp.Name = "btnHelp"
+        Me.btnHelp.UseVisualStyleBackColor = True
         '
         'frmUpdatePassword
         '
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnHelp)
         Me.Controls.Add(Me.btnUpdateUsers)
         Me.Controls.Add(Me.grpPasswordProperties)
         Me.Controls.Add(Me.lblUsers)
@@ -234,10 +234,10 @@ Partial Class frmUpdatePassword
         Me.Controls.Add(Me.grpPassWords)
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnNext)
-        Me.Controls.Add(Me.lblCreatedUsernames)
-        Me.Controls.Add(Me.lstCreatedUserAccounts)
-        Me.Controls.Add(Me.lstGeneratedUsernames)
-        Me.Controls.Add(Me.lblGeneratedUsers)
+        Me.Controls.Add(Me.lblUpdatedUsernames)
+        Me.Controls.Add(Me.lstUpdatedUserAccounts)
+        Me.Controls.Add(Me.lstUnitUsernames)
+        Me.Controls.Add(Me.lblUnitUsernames)
         Me.Name = "frmUpdatePassword"
         Me.grpPassWords.ResumeLayout(False)
         Me.grpPassWords.PerformLayout()
@@ -247,10 +247,10 @@ Partial Class frmUpdatePassword
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents lblCreatedUsernames As System.Windows.Forms.Label
-    Friend WithEvents lstCreatedUserAccounts As System.Windows.Forms.ListBox
-    Friend WithEvents lstGeneratedUsernames As System.Windows.Forms.ListBox
-    Friend WithEvents lblGeneratedUsers As System.Windows.Forms.Label
+    Friend WithEvents lblUpdatedUsernames As System.Windows.Forms.Label
+    Friend WithEvents lstUpdatedUserAccounts As System.Windows.Forms.ListBox
+    Friend WithEvents lstUnitUsernames As System.Windows.Forms.ListBox
+    Friend WithEvents lblUnitUsernames As System.Windows.Forms.Label
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents btnNext As System.Windows.Forms.Button
     Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
@@ -274,5 +274,5 @@ Partial Class frmUpdatePassword
     Friend WithEvents rbtnPassNeverExpires As System.Windows.Forms.RadioButton
     Friend WithEvents rbtnChangeAtFirstLogon As System.Windows.Forms.RadioButton
     Friend WithEvents btnUpdateUsers As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnHelp As System.Windows.Forms.Button
 End Class

@@ -26,16 +26,16 @@ Public Class frmUpdatePassword
     Private Sub BindUsernameList()
         ' Clearing DataSource first makes the list rebind even when the same list object is passed
         ' again.
-        lstGeneratedUsernames.DataSource = Nothing
-        lstGeneratedUsernames.DisplayMember = "UserName"
-        lstGeneratedUsernames.ValueMember = "UserName"
-        lstGeneratedUsernames.DataSource = _usernameList
+        lstUnitUsernames.DataSource = Nothing
+        lstUnitUsernames.DisplayMember = "UserName"
+        lstUnitUsernames.ValueMember = "UserName"
+        lstUnitUsernames.DataSource = _usernameList
     End Sub
-    Private Sub BindCreatedUsersList(ByVal lstUser As List(Of ADUser))
-        lstCreatedUserAccounts.DataSource = Nothing
-        lstCreatedUserAccounts.DisplayMember = "UserNameAndPassword"
-        lstCreatedUserAccounts.ValueMember = "UserName"
-        lstCreatedUserAccounts.DataSource = lstUser
+    Private Sub BindUpdatedUsersList(ByVal lstUser As List(Of ADUser))
+        lstUpdatedUserAccounts.DataSource = Nothing
+        lstUpdatedUserAccounts.DisplayMember = "UserNameAndPassword"
+        lstUpdatedUserAccounts.ValueMember = "UserName"
+        lstUpdatedUserAccounts.DataSource = lstUser
     End Sub
 
 #End Region
@@ -49,8 +49,8 @@ Public Class frmUpdatePassword
 
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
         Dim frmnext As New frmCreatedUserPrint
-        ' This passes the list bound by BindCreatedUsersList. It is Nothing if no update has run.
-        frmnext.UserList = lstCreatedUserAccounts.DataSource
+        ' This passes the list bound by BindUpdatedUsersList. It is Nothing if no update has run.
+        frmnext.UserList = lstUpdatedUserAccounts.DataSource
         frmnext.Show()
         Me.Hide()
 
@@ -81,11 +81,11 @@ Public Class frmUpdatePassword
 #End Region
 
 #Region "Form Methods"
-    Private Sub frmCreateADUser_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmUpdatePassword_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         frmMainMenu.Show()
     End Sub
 
-    Private Sub frmCreateADUser_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmUpdatePassword_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The unit browser stays disabled unless ADManager reports an authenticated user.
         Dim bAuthenticated As Boolean = ADManager.IsUserAuthenticated()
         btnShowAD.Enabled = bAuthenticated
@@ -101,8 +101,8 @@ Public Class frmUpdatePassword
         lblDefaultPasswordFile.Text = ConfigurationManager.AppSettings("defaultPassFile")
         ' Text items left in this list are cleared because the draw and tooltip handlers expect
         ' ADUser items.
-        If (lstCreatedUserAccounts.Items.Count > 0 AndAlso TypeOf (lstCreatedUserAccounts.Items(0)) Is String) Then
-            lstCreatedUserAccounts.Items.Clear()
+        If (lstUpdatedUserAccounts.Items.Count > 0 AndAlso TypeOf (lstUpdatedUserAccounts.Items(0)) Is String) Then
+            lstUpdatedUserAccounts.Items.Clear()
         End If
     End Sub
 
@@ -111,15 +111,15 @@ Public Class frmUpdatePassword
 #Region "Update"
 
     Private Sub UpdateUsers()
-        If lstGeneratedUsernames.SelectedItems.Count > 0 Then
+        If lstUnitUsernames.SelectedItems.Count > 0 Then
             Dim oADM As New ADManager()
             Dim lstUser As New List(Of ADUser)
             ' Passing the selection count lets generated passwords come out one per selected user.
-            Dim bReturn As Boolean = ReadPassWord(lstGeneratedUsernames.SelectedItems.Count)
+            Dim bReturn As Boolean = ReadPassWord(lstUnitUsernames.SelectedItems.Count)
             If bReturn Then
                 Try
                     Dim iCtr As Integer = 0
-                    For Each oCurrUser As ADUser In lstGeneratedUsernames.SelectedItems
+                    For Each oCurrUser As ADUser In lstUnitUsernames.SelectedItems
                         Dim sStatus As String = String.Empty
                         If bReturn Then
                             If rbtnSameForAll.Checked Then
@@ -147,8 +147,8 @@ Public Class frmUpdatePassword
                         lstUser.Add(oCurrUser)
                         ' Rebinding after each account lets the results list grow as updates
                         ' finish.
-                        BindCreatedUsersList(lstUser)
-                        If lstCreatedUserAccounts.Items.Count > 0 Then
+                        BindUpdatedUsersList(lstUser)
+                        If lstUpdatedUserAccounts.Items.Count > 0 Then
                             btnNext.Enabled = True
                         Else
                             btnNext.Enabled = False
@@ -164,21 +164,21 @@ Public Class frmUpdatePassword
 #End Region
 
 #Region "Tooltips"
-    Private Sub lstCreatedUserAccounts_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lstCreatedUserAccounts.MouseMove
+    Private Sub lstUpdatedUserAccounts_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lstUpdatedUserAccounts.MouseMove
         'This will give us the index that is being selected
         If TypeOf sender Is ListBox Then
             Dim lstBox As ListBox = CType(sender, ListBox)
             Dim pnt As New Point(e.X, e.Y)
             Dim index As Integer = lstBox.IndexFromPoint(pnt)
             If index >= 0 AndAlso index < lstBox.Items.Count Then
-                Dim oAdm As ADUser = lstBox.Items(index)
+                Dim oUser As ADUser = lstBox.Items(index)
                 Dim sTool As String
                 ' For failed accounts the tooltip shows the failure status instead of the full
                 ' name.
-                If oAdm.Status.Contains("<!>") Then
-                    sTool = oAdm.Status
+                If oUser.Status.Contains("<!>") Then
+                    sTool = oUser.Status
                 Else
-                    sTool = oAdm.FullName
+                    sTool = oUser.FullName
                 End If
                 Me.ToolTip1.SetToolTip(lstBox, sTool)
             End If
@@ -186,7 +186,7 @@ Public Class frmUpdatePassword
 
     End Sub
 
-    Private Sub lstGeneratedUsernames_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lstGeneratedUsernames.MouseMove
+    Private Sub lstUnitUsernames_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lstUnitUsernames.MouseMove
         'This will give us the index that is being selected
         If TypeOf sender Is ListBox Then
             Dim lstBox As ListBox = CType(sender, ListBox)
@@ -202,17 +202,17 @@ Public Class frmUpdatePassword
 
 #Region "Draw Handler"
 
-    Private Sub lstCreatedUserAccounts_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles lstCreatedUserAccounts.DrawItem
-        If lstCreatedUserAccounts.Items.Count > 0 AndAlso TypeOf (lstCreatedUserAccounts.Items(e.Index)) Is ADUser Then
-            Dim oAdm As ADUser = lstCreatedUserAccounts.Items(e.Index)
+    Private Sub lstUpdatedUserAccounts_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles lstUpdatedUserAccounts.DrawItem
+        If lstUpdatedUserAccounts.Items.Count > 0 AndAlso TypeOf (lstUpdatedUserAccounts.Items(e.Index)) Is ADUser Then
+            Dim oUser As ADUser = lstUpdatedUserAccounts.Items(e.Index)
             Dim FontBrush As Brush
             ' A Status containing "<!>" marks a failed update, which is drawn in red.
-            If oAdm.Status.Contains("<!>") Then
+            If oUser.Status.Contains("<!>") Then
                 FontBrush = System.Drawing.Brushes.Red
-                e.Graphics.DrawString(oAdm.UserNameAndPassword, e.Font, FontBrush, e.Bounds, StringFormat.GenericDefault)
+                e.Graphics.DrawString(oUser.UserNameAndPassword, e.Font, FontBrush, e.Bounds, StringFormat.GenericDefault)
             Else
                 FontBrush = System.Drawing.Brushes.Black
-                e.Graphics.DrawString(oAdm.UserNameAndPassword, e.Font, FontBrush, e.Bounds, StringFormat.GenericDefault)
+                e.Graphics.DrawString(oUser.UserNameAndPassword, e.Font, FontBrush, e.Bounds, StringFormat.GenericDefault)
             End If
 
         End If
@@ -240,10 +240,10 @@ Public Class frmUpdatePassword
     Private Function ImportPassword(ByVal fileName As String) As List(Of String)
         Dim lstPassWords As New List(Of String)
         Dim lines As String() = System.IO.File.ReadAllLines(fileName)
-        For Each currName As String In lines
+        For Each currLine As String In lines
             ' Empty and blank lines are skipped.
-            If (currName.Trim.Length > 0) Then
-                lstPassWords.Add(currName.Trim)
+            If (currLine.Trim.Length > 0) Then
+                lstPassWords.Add(currLine.Trim)
             End If
         Next
         Return lstPassWords
@@ -313,7 +313,7 @@ Public Class frmUpdatePassword
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Help.ShowHelp(Me, IO.Path.GetDirectoryName(Application.ExecutablePath) + "\help.chm")
     End Sub
 

@@ -16,8 +16,8 @@ Public Class UpdatePasswordTests
         _screen.Show()
         ChooseUnit(New ADLookup(SalesDn, "Sales", "organizationalUnit"))
         _screen.SetUserNames(_mgr.FindMembersInOU(SalesDn, "user"))
-        _screen.lstGeneratedUsernames.SetSelected(0, True)
-        _screen.lstGeneratedUsernames.SetSelected(1, True)
+        _screen.lstUnitUsernames.SetSelected(0, True)
+        _screen.lstUnitUsernames.SetSelected(1, True)
     End Sub
 
     ''' <summary>
@@ -28,7 +28,7 @@ Public Class UpdatePasswordTests
     End Sub
 
     Private Function Updated() As List(Of ADUser)
-        Return _screen.lstCreatedUserAccounts.Items.Cast(Of ADUser)().ToList()
+        Return _screen.lstUpdatedUserAccounts.Items.Cast(Of ADUser)().ToList()
     End Function
 
     <Fact>
