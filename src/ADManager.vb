@@ -15,7 +15,7 @@ Public Class ADManager
     'server and credentials
     Private Shared adDom As String
     ''' <summary>
-    ''' Every path here is this prefix plus a DN or domain; EnumerateOU strips its 7 characters and
+    ''' Every path here is this prefix plus a DN or domain; EnumerateOU strips it and
     ''' AddToGroup removes it before writing member values.
     ''' </summary>
     Private Shared connPrefix As String = "LDAP://"
@@ -221,7 +221,7 @@ Public Class ADManager
                             ' InStr above is a substring test, so schemaFilter can list several
                             ' class names in one string.
                             Dim lkp As New ADLookup()
-                            lkp.Path = child.Path.Remove(0, 7)
+                            lkp.Path = child.Path.Remove(0, connPrefix.Length)
                             ' Drops the 3-character prefix such as "CN=" or "OU="; "OU=Sales"
                             ' gives "Sales".
                             lkp.Name = child.Name.Remove(0, 3)
@@ -329,11 +329,11 @@ Public Class ADManager
             resultEntry = result.GetDirectoryEntry()
             'parses results
             If returnValue.Equals(returnType.distinguishedName) Then
-                resolvedPath = "LDAP://" + resultEntry.Properties("distinguishedName").Value
+                resolvedPath = connPrefix + resultEntry.Properties("distinguishedName").Value
             End If
             'check if key or not
             If returnValue.Equals(returnType.ObjectGUID) Then
-                resolvedPath = "LDAP://" + resultEntry.Guid.ToString()
+                resolvedPath = connPrefix + resultEntry.Guid.ToString()
             End If
             resultEntry.Dispose()
             search.Dispose()

@@ -8,7 +8,6 @@ Public Class frmCopyFile
     End Sub
 
     Private Sub btnBaseFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBaseFolder.Click
-        Dim objType As Type = FolderBrowserDialog1.GetType
         FolderBrowserDialog1.RootFolder = Environment.SpecialFolder.Desktop
         If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtBaseFolder.Text = FolderBrowserDialog1.SelectedPath
